@@ -34,6 +34,7 @@ Public Class Form1
         initialize()
 
         load_mem_file()
+        If Me.IsDisposed Then Exit Sub
         ' Keeps this form in front while the log window is opened and placed. It is turned off
         ' again once placement is done.
         Me.TopMost = True

@@ -21,6 +21,8 @@ Module Module1_変数設定_初期化
     Public Const TILE_STEP As Integer = 60 + 2
     Public Const LEFT_MERGIN As Integer = 12
     Public Const TOP_MERGIN As Integer = 12
+    Public Const BD_SPACE As Integer = TILE_STEP
+    Public Const BD_MERGIN As Integer = LEFT_MERGIN
     Public Const DEPTH_LIMIT As Integer = 100
     Public Const MAXDATA As Integer = 1000000
     Public Const MAX_TURN As Integer = 100
