@@ -28,13 +28,18 @@ Friend Module Player
     ''' <summary>Queues the press of OK on the next message box, keeping its text in Said.</summary>
     Friend Sub AnswerMessage()
         answers.Enqueue(Function(f)
-                            Dim text = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
-                            If text Is Nothing Then Return False
-                            Said.Add(CStr(text.GetValue(f)))
+                            If f.GetType().Name <> "MessageBoxForm" Then Return False
+                            Said.Add(TextOf(f))
                             f.Close()
                             Return True
                         End Function)
     End Sub
+
+    ''' <summary>A message box's text (Mono keeps it in a field of its form), else the title.</summary>
+    Private Function TextOf(ByVal f As Form) As String
+        Dim field = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+        Return If(field Is Nothing, f.Text, CStr(field.GetValue(f)))
+    End Function
 
     Friend ReadOnly Property Unanswered As Integer
         Get
@@ -42,14 +47,16 @@ Friend Module Player
         End Get
     End Property
 
+    ''' <summary>Answers the open dialog; one that is not the next expected fails the test.</summary>
     Private Sub Tick(ByVal sender As Object, ByVal e As EventArgs)
-        If answers.Count = 0 Then Exit Sub
-        For Each f In Application.OpenForms.Cast(Of Form).ToArray()
-            If f.Visible AndAlso answers.Peek()(f) Then
-                answers.Dequeue()
-                Exit Sub
-            End If
-        Next
+        Dim dialog = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Visible AndAlso f.Modal)
+        If dialog Is Nothing Then Exit Sub
+        If answers.Count > 0 AndAlso answers.Peek()(dialog) Then
+            answers.Dequeue()
+        Else
+            faults.Add(New InvalidOperationException("unexpected dialog: " & TextOf(dialog)))
+            dialog.Close()
+        End If
     End Sub
 
     ''' <summary>
@@ -91,6 +98,24 @@ Friend Module Player
             Assert.True(done.Wait(TimeSpan.FromMinutes(2)), "the program waits for an answer")
         End Using
         If failure IsNot Nothing Then failure.Throw()
+    End Sub
+
+    ''' <summary>The program's forms: the default instances that its code opens and writes to.</summary>
+    Friend ReadOnly Property Program As TileGame.My.MyProject.MyForms
+        Get
+            Return TileGame.My.MyProject.Forms
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Starts the program's board as its start does, with no learned data, and answers who begins.
+    ''' </summary>
+    Friend Sub StartGame(ByVal playerFirst As Boolean)
+        IO.File.Delete(MemoryFile)
+        Answer(Of form8)(Sub(f) f.btnStart.PerformClick())
+        Answer(Of Form4)(Sub(f) If playerFirst Then f.btnButton1.PerformClick() Else f.btnButton2.PerformClick())
+        Program.Form1.Show()
+        Assert.Equal(0, Unanswered)
     End Sub
 
     ''' <summary>The memory file beside the program, where the program keeps it.</summary>
