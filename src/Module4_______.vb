@@ -169,7 +169,9 @@ Module Module4_ファイル操作
                     ' into the Catch.
                     pos1 = InStr(str1, " ")
                     pos2 = InStr(pos1 + 1, str1, " ")
-                    mem_pattern(i) = Val("&h" & Left(str1, pos1 - 1))
+                    ' The & suffix reads the hex as Long: a pattern of four digits from 8000 up stays
+                    ' positive instead of turning into a negative Short.
+                    mem_pattern(i) = Val("&h" & Left(str1, pos1 - 1) & "&")
                     ' The slice keeps the trailing space before the hit count, and Val ignores it.
                     mem_inhibit(i) = Val("&h" & Mid(str1, pos1 + 1, pos2 - pos1))
                     mem_winhit(i) = Val(Mid(str1, pos2 + 1))
