@@ -26,7 +26,7 @@ Public Class HelpTests
                  Program.Form1.btnHelp.PerformClick()
                  Program.Form6.btnTlwinHelp.PerformClick()
 
-                 Assert.Equal({"ヘルプファイル tlwin3_help.txt が見つかりません"}, Said)
+                 Assert.Equal("ヘルプファイル tlwin3_help.txt が見つかりません", Said.Last())
                  Assert.DoesNotContain(Application.OpenForms.OfType(Of Form7)(), Function(f) f.Visible)
              End Sub)
     End Sub

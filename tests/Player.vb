@@ -13,7 +13,7 @@ Friend Module Player
     Private uiThread As Thread
     Private ReadOnly faults As New List(Of Exception)
 
-    ''' <summary>The texts of the message boxes answered, oldest first.</summary>
+    ''' <summary>The texts of the dialogs answered, oldest first.</summary>
     Friend ReadOnly Said As New List(Of String)
 
     ''' <summary>Queues the press of a button of the next dialog of type T.</summary>
@@ -25,20 +25,24 @@ Friend Module Player
                         End Function)
     End Sub
 
-    ''' <summary>Queues the press of OK on the next message box, keeping its text in Said.</summary>
+    ''' <summary>Queues the press of OK on the next message box.</summary>
     Friend Sub AnswerMessage()
         answers.Enqueue(Function(f)
                             If f.GetType().Name <> "MessageBoxForm" Then Return False
-                            Said.Add(TextOf(f))
                             f.Close()
                             Return True
                         End Function)
     End Sub
 
-    ''' <summary>A message box's text (Mono keeps it in a field of its form), else the title.</summary>
+    ''' <summary>
+    ''' A dialog's message: a message box's text (Mono keeps it in a field of its form), the
+    ''' program's label lblMessage, else the title.
+    ''' </summary>
     Private Function TextOf(ByVal f As Form) As String
         Dim field = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
-        Return If(field Is Nothing, f.Text, CStr(field.GetValue(f)))
+        If field IsNot Nothing Then Return CStr(field.GetValue(f))
+        Dim label = f.Controls.Find("lblMessage", False)
+        Return If(label.Length = 0, f.Text, label(0).Text)
     End Function
 
     Friend ReadOnly Property Unanswered As Integer
@@ -51,10 +55,12 @@ Friend Module Player
     Private Sub Tick(ByVal sender As Object, ByVal e As EventArgs)
         Dim dialog = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Visible AndAlso f.Modal)
         If dialog Is Nothing Then Exit Sub
+        Dim text = TextOf(dialog)
         If answers.Count > 0 AndAlso answers.Peek()(dialog) Then
             answers.Dequeue()
+            Said.Add(text)
         Else
-            faults.Add(New InvalidOperationException("unexpected dialog: " & TextOf(dialog)))
+            faults.Add(New InvalidOperationException("unexpected dialog: " & text))
             dialog.Close()
         End If
     End Sub
@@ -92,6 +98,11 @@ Friend Module Player
                              For Each f In Application.OpenForms.Cast(Of Form).ToArray()
                                  f.Close()
                              Next
+                             Program.Form1 = Nothing
+                             Program.Form2 = Nothing
+                             Program.Form6 = Nothing
+                             Program.Form7 = Nothing
+                             Application.DoEvents()
                              done.Set()
                          End Try
                      End Sub)
@@ -117,6 +128,42 @@ Friend Module Player
         Program.Form1.Show()
         Assert.Equal(0, Unanswered)
     End Sub
+
+    ''' <summary>Clicks the board at a point of its picture, as the mouse would.</summary>
+    Friend Sub ClickAt(ByVal x As Integer, ByVal y As Integer)
+        Dim box = Program.Form1.PictureBox1
+        Cursor.Position = box.PointToScreen(New Point(x, y))
+        GetType(Control).GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).
+            Invoke(box, {New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)})
+    End Sub
+
+    ''' <summary>Clicks the middle of the cell at row mm, column nn.</summary>
+    Friend Sub ClickCell(ByVal mm As Integer, ByVal nn As Integer)
+        ClickAt(BD_SPACE * nn + BD_MERGIN + TILE_SIZE \ 2, BD_SPACE * mm + BD_MERGIN + TILE_SIZE \ 2)
+    End Sub
+
+    ''' <summary>Sets the live board from three rows: "." empty, "W" white (1), "B" blue (2).</summary>
+    Friend Sub Place(ByVal ParamArray rows() As String)
+        init_board()
+        For i = 1 To 3
+            For j = 1 To 3
+                bd(i, j, 0) = CShort(".WB".IndexOf(rows(i - 1)(j - 1)))
+            Next
+        Next
+    End Sub
+
+    ''' <summary>The live board as rows, written as Place takes them.</summary>
+    Friend Function Board() As String
+        Dim rows As New List(Of String)
+        For i = 1 To 3
+            Dim row = ""
+            For j = 1 To 3
+                row &= ".WB"(bd(i, j, 0))
+            Next
+            rows.Add(row)
+        Next
+        Return String.Join("|", rows)
+    End Function
 
     ''' <summary>The memory file beside the program, where the program keeps it.</summary>
     Friend ReadOnly Property MemoryFile As String
