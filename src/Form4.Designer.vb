@@ -67,7 +67,7 @@ Partial Class Form4
         Me.Name = "Form4"
         Me.ShowIcon = False
         Me.ShowInTaskbar = False
-        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
         Me.Text = "3x3 TileGame"
         Me.ResumeLayout(False)
 

@@ -5,6 +5,10 @@
 Public Class Form4
 
     Private Sub Form4_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ' Opens over Form1's right-hand, message side, so that no button lies over a board cell.
+        Me.Left = Form1.Left + Form1.Width - Me.Width
+        Me.Top = Form1.Top + (Form1.Height - Me.Height) \ 2
+
         lblMessage.Text = yesNoDialogueText
         btnButton1.Text = yesNoButton1Text
         btnButton2.Text = yesNoButton2Text

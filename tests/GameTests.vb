@@ -78,6 +78,25 @@ Public Class GameTests
     End Sub
 
     <Fact>
+    Public Sub YesAfterAGameTheComputerOpenedLeavesAnEmptyBoardForThePlayer()
+        OnUi(Sub()
+                 StartGame(False)
+                 Place(".B.", "WBW", "...")
+                 Answer(Of Form4)(Sub(f)
+                                      Dim yes = f.btnButton1
+                                      Cursor.Position = yes.PointToScreen(New Point(yes.Width \ 2, yes.Height \ 2))
+                                      yes.PerformClick()
+                                  End Sub)
+                 ClickCell(3, 1)
+
+                 Assert.Equal("わたしの勝ちです　もう一度やりますか？", Said.Last())
+                 Assert.Equal("...|...|...", Board())
+                 Assert.Equal(0, turn_count)
+                 Assert.Contains("あなたの番です", Program.Form1.lblMessage1.Text)
+             End Sub)
+    End Sub
+
+    <Fact>
     Public Sub StopClosesTheGameAndTheLogWindow()
         OnUi(Sub()
                  StartGame(True)
