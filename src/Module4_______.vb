@@ -114,8 +114,8 @@ Module Module4_ファイル操作
             Exit Sub
         End If
 
+        Dim sr As IO.StreamReader = Nothing
         Try
-            Dim sr As IO.StreamReader
 
             ' StreamReaderオブジェクトの作成
             sr = New IO.StreamReader(mem_file_path, System.Text.Encoding.Default)
@@ -205,6 +205,7 @@ Module Module4_ファイル操作
             draw_message("", "")
 
         Catch
+            If sr IsNot Nothing Then sr.Close()
             MessageBox.Show("メモリーファイルに異常があります。設定を初期化します　　", "TileGame", MessageBoxButtons.OK, MessageBoxIcon.Information)
             initialize()
             Exit Sub

@@ -55,6 +55,8 @@ Public Class MemoryFileTests
 
                  Assert.Contains(message, Said(0))
                  Assert.Equal({0, 0}, {game_count, mem_count})
+                 save_mem_file()
+                 Assert.Equal("memory file for TLWIN3", IO.File.ReadLines(MemoryFile).First())
              End Sub)
     End Sub
 
