@@ -298,15 +298,16 @@ GoToCompPrivate:
                     mm_pos = 0
                     nn_pos = 0
 
-                    ' The starting player alternates each game. When the computer is to start
-                    ' next, no jump is made: flow falls through to GoToCompPrivate2 below, and the
-                    ' computer moves.
+                    ' The starting player alternates each game. When the player is to start next,
+                    ' the handler ends and waits for a click. When the computer is to start, flow
+                    ' falls through to GoToCompPrivate2 below, and the computer moves.
                     If starter_flag = 2 Then
                         starter_flag = 1 '１．プレイヤー　２．CPU
                         human_or_comp = 1 '１．プレイヤー　２．CPU
                         mouse_enabled_flag = 1
 
-                        GoTo GoToCompPrivate   'コンピュータから
+                        draw_message("　　　　あなたの番です", "")
+                        Exit Sub
                     Else
                         starter_flag = 2  '１．プレイヤー　２．CPU
                         human_or_comp = 2 '１．プレイヤー　２．CPU
@@ -437,13 +438,14 @@ GoToCompPrivate2:
                     mm_pos = 0
                     nn_pos = 0
 
-                    ' The starting player alternates here as well. Both branches jump back, so the
-                    ' next game starts without a further click.
+                    ' The starting player alternates here as well. The player's game waits for a
+                    ' click; the computer's jumps back and opens without one.
                     If starter_flag = 2 Then
                         starter_flag = 1 '１．プレイヤー　２．CPU
                         human_or_comp = 1 '１．プレイヤー　２．CPU
                         mouse_enabled_flag = 1
-                        GoTo GoToCompPrivate   'コンピュータから
+                        draw_message("　　　　あなたの番です", "")
+                        Exit Sub
                     Else
                         starter_flag = 2  '１．プレイヤー　２．CPU
                         human_or_comp = 2 '１．プレイヤー　２．CPU

@@ -77,19 +77,21 @@ Public Class GameTests
              End Sub)
     End Sub
 
-    <Fact>
-    Public Sub YesAfterAGameTheComputerOpenedLeavesAnEmptyBoardForThePlayer()
+    <Theory>
+    <InlineData(".B.|WBW|...", 3, 1)>
+    <InlineData("B..|WW.|B..", 2, 3)>
+    Public Sub YesAfterAGameTheComputerOpenedLeavesAnEmptyBoardForThePlayer(ByVal rows As String, ByVal mm As Integer, ByVal nn As Integer)
         OnUi(Sub()
                  StartGame(False)
-                 Place(".B.", "WBW", "...")
+                 Place(rows.Split("|"c))
+                 ' はい pressed from the keyboard, with the pointer resting over an empty cell.
                  Answer(Of Form4)(Sub(f)
-                                      Dim yes = f.btnButton1
-                                      Cursor.Position = yes.PointToScreen(New Point(yes.Width \ 2, yes.Height \ 2))
-                                      yes.PerformClick()
+                                      Cursor.Position = Program.Form1.PictureBox1.PointToScreen(New Point(BD_SPACE + BD_MERGIN + 10, BD_SPACE + BD_MERGIN + 10))
+                                      f.btnButton1.PerformClick()
                                   End Sub)
-                 ClickCell(3, 1)
+                 ClickCell(mm, nn)
 
-                 Assert.Equal("わたしの勝ちです　もう一度やりますか？", Said.Last())
+                 Assert.EndsWith("の勝ちです　もう一度やりますか？", Said.Last())
                  Assert.Equal("...|...|...", Board())
                  Assert.Equal(0, turn_count)
                  Assert.Contains("あなたの番です", Program.Form1.lblMessage1.Text)
