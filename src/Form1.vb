@@ -43,7 +43,7 @@ Public Class Form1
 
             Dim H As Integer, W As Integer
             H = Screen.GetWorkingArea(Me).Height
-            W = Screen.GetWorkingArea(Me).Width
+            W = Screen.GetWorkingArea(Me).Right
 
             ' Puts the log window to the right of the game. If it would run past the work area,
             ' both windows shift left, and this form is kept at 0 or more. Example: W=1366,
@@ -57,7 +57,7 @@ Public Class Form1
                 If Me.Left < 0 Then Me.Left = 0
             End If
 
-            Form2.Top = 0
+            Form2.Top = Screen.GetWorkingArea(Me).Top
             Form2.Height = H
 
             Form2.Show()
@@ -458,6 +458,7 @@ GoToCompPrivate2:
                     save_mem_file()
                     Me.Close()
                     Form2.Close()
+                    Exit Sub
                 End If
 
 

@@ -59,7 +59,7 @@ Public Class form3
             Dim mainMonitorRect As Rectangle = Screen.GetWorkingArea(Me)
             h = mainMonitorRect.Height
             mainMonitorRect = Screen.GetWorkingArea(Me)
-            w = mainMonitorRect.Width
+            w = mainMonitorRect.Right
 
 
             Form2.Left = Form1.Left + Form1.Width
@@ -73,8 +73,8 @@ Public Class form3
                     Form1.Left = 0
                 End If
             End If
-            ' The log window spans the full working-area height from the top edge.
-            Form2.Top = 0
+            ' The log window spans the full working-area height from its top edge.
+            Form2.Top = mainMonitorRect.Top
             Form2.Height = h
             Form2.Show()
 
