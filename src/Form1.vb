@@ -135,11 +135,9 @@ Public Class Form1
             disp_board(0)
             draw_board()
 
-            Dim Dummy_sender As Object
-
-            ' The handler takes the click point from Cursor.Position and never reads e, so Nothing
-            ' is accepted here.
-            PictureBox1_MouseDown(Dummy_sender, Nothing)
+            ' The handler takes the click point from Cursor.Position and never reads sender or e, so
+            ' Nothing is accepted here.
+            PictureBox1_MouseDown(Nothing, Nothing)
         End If
         mouse_enabled_flag = 1
     End Sub

@@ -58,7 +58,6 @@ Public Class form3
             Dim w As Integer
             Dim mainMonitorRect As Rectangle = Screen.GetWorkingArea(Me)
             h = mainMonitorRect.Height
-            mainMonitorRect = Screen.GetWorkingArea(Me)
             w = mainMonitorRect.Right
 
 
@@ -108,9 +107,7 @@ Public Class form3
         max_depth_list(1) = searchDepth
         ' Passes the current message texts back through draw_message unchanged, after the new
         ' depth is stored.
-        Dim message1 As String = Form1.lblMessage1.Text
-        Dim message2 As String = Form1.lblMessage2.Text
-        draw_message(message1, message2)
+        draw_message(Form1.lblMessage1.Text, Form1.lblMessage2.Text)
 
         If rbnAlwaysRandomTrue.Checked = True Then
             alwaysRandom = True

@@ -2,14 +2,13 @@ Public Class Form7
 
     Private Sub Form7_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim fileName As String
-        Dim dirName As String
         Dim fileno As Integer
 
         Me.Location = New System.Drawing.Point(Form1.Left, Form1.Top)
         txtHelp.Top = 0
         txtHelp.Left = 0
 
-        fileName = dirName & helpName
+        fileName = helpName
 
         ' Any helpName other than tlwin3_help.txt is titled as the algorithm text.
         If helpName = "tlwin3_help.txt" Then
@@ -20,8 +19,6 @@ Public Class Form7
 
         ' Cleared so a missing file leaves no old text behind.
         txtHelp.Text = ""
-        dirName = CurDir()
-        If Microsoft.VisualBasic.Right(dirName, 1) <> "\" Then dirName = dirName & "\"
 
         If Dir(fileName, vbNormal) <> "" Then
             fileno = FreeFile()

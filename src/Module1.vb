@@ -38,7 +38,7 @@ Module Module1_変数設定_初期化
     ''' </summary>
     Public bd(BOARD_SIZE + 1, BOARD_SIZE + 1, MAX_TURN) As Short
     Public mm_pos, nn_pos, turn_count, game_count As Integer
-    Public chg_counter As Object
+    Public chg_counter As Integer
     Public judge1, judge9 As Integer
     Public buffer, mem_file_path, guest_file_path, backup_file_path As String
     Public max_depth As Integer
@@ -85,7 +85,7 @@ Module Module1_変数設定_初期化
     Public ok_nn(SIZE_SIZE) As Integer
     Public best_mm(SIZE_SIZE) As Integer
     Public best_nn(SIZE_SIZE) As Integer
-    Public old_renshou_count As Object
+    Public old_renshou_count As Integer
     Public inh_matrix(BOARD_SIZE, BOARD_SIZE) As Integer
     ''' <summary>
     ''' An upper bound of MAXDATA gives 1,000,001 entries in each of these three arrays.

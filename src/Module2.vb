@@ -12,7 +12,7 @@ Module Module2
     Function eval_comp(ByVal mm As Integer, ByVal nn As Integer, ByVal depth As Integer) As Integer
 
         Dim i%, j%, k%, m%, n%
-        Dim value%, wmm%, wnn%
+        Dim wmm%
 
         If judge_comp(mm, nn, depth) = 1 Then
             ' A sooner win scores higher: depth 1 gives 99, depth 3 gives 97.
@@ -61,7 +61,7 @@ Module Module2
     Function eval_human(ByVal mm As Integer, ByVal nn As Integer, ByVal depth As Integer) As Integer
 
         Dim i%, j%, k%, m%, n%
-        Dim value%, wmm%, wnn%
+        Dim wmm%
 
         If judge_human(mm, nn, depth) = 1 Then
             ' Example: a human win found at depth 2 scores -98.
@@ -254,9 +254,8 @@ Module Module2
 
     Sub remove_comp(ByVal mm As Integer, ByVal nn As Integer, ByVal depth As Integer)
 
-        Dim z As Integer
         Dim c1%, c2%, c3%, c4%
-        Dim s1%, s2%, s3%, s4%, t1%, t2%, t3%, t4%
+        Dim s1%, s2%, t1%, t2%
         Dim w1%, w2%, w3%, w4%
 
         'まず変数設定　関数の処理入り口
@@ -305,9 +304,8 @@ Module Module2
     'この関数は人間を残してcompを解除するため、事前に前もって実行する
 
     Sub remove_human(ByVal mm As Integer, ByVal nn As Integer, ByVal depth As Integer)
-        Dim z As Integer
         Dim c1%, c2%, c3%, c4%
-        Dim s1%, s2%, s3%, s4%, t1%, t2%, t3%, t4%
+        Dim s1%, s2%, t1%, t2%
         Dim w1%, w2%, w3%, w4%
 
         c1 = 0
@@ -367,7 +365,7 @@ Module Module2
 
     'mm_pos nn_posは返り値の最好手の座標
     Sub N_tegachi(ByVal xx As Integer)
-        Dim mm%, nn%, i%, j%, k%, ii%, jj%
+        Dim mm%, nn%, i%, j%
         Dim temp%
 
         ' Layers 1 to max_depth are written, so the third dimension of bd must reach max_depth.

@@ -113,7 +113,6 @@ Module Module3
 
         Dim lineColor As Pen
         Dim i, j As Integer
-        Dim c As Short
 
         For i = 1 To 3
             For j = 1 To 3

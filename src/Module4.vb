@@ -87,10 +87,8 @@ Module Module4_ファイル操作
         Dim b As String
         Dim i As Integer
         Dim file_path As String
-        Dim k As Integer
         Dim str1 As String
         Dim pos1, pos2 As Integer
-        Dim str2 As String
 
         file_path = GetAppPath()
         If Right(file_path, 1) <> "\" Then

@@ -136,9 +136,9 @@ Module Module5_先読み処理
         Dim B As Integer
         Dim eval As Integer
         Dim branch As Integer
-        Dim i As Object
-        Dim j As Object
-        Dim k As Object
+        Dim i As Integer
+        Dim j As Integer
+        Dim k As Integer
         branch = 0
 
         count_space()

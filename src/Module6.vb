@@ -4,9 +4,6 @@ Module Module6_記憶処理
         regulation()
 
         Dim n As Integer
-        Dim i As Integer
-        Dim j As Integer
-        Dim m As Integer
 
         ' regulation has already reduced the board to its smallest mirrored form, so a position
         ' and its mirror images share one entry; the first match is used.
@@ -66,7 +63,6 @@ set_point:
         Dim k As Integer
         Dim bd_real(,) As Integer = New Integer(3, 3) {}
         Dim bd_tmp(,) As Integer = New Integer(3, 3) {}
-        Dim mem_num As Integer
         Dim d As Integer
 
         If mem_count = 0 Then
@@ -150,8 +146,6 @@ set_point2:
     Public Sub add_hit_list()        ' hit_mem_num,hit_inh_pos(), hit_countをセット
         Dim j As Integer
         Dim n As Integer
-        Dim i As Integer
-        Dim m As Integer
 
         j = mm_pos
         n = nn_pos
@@ -183,7 +177,6 @@ set_point2:
     Public Sub set_mem_winhit()
         ' LPが勝った手順を記録する
         Dim i As Integer
-        Dim k As Integer
         Dim m As Integer
         Dim n As Integer
         Dim o As Integer
@@ -235,7 +228,6 @@ set_point2:
     Public Sub set_mem_winhit_xx()       'すべて禁止状態で敗れたときに反省後の残った手順の記録
         ' LPが勝った手順を記録する
         Dim i As Integer
-        Dim k As Integer
         Dim m As Integer
         Dim n As Integer
         Dim o As Integer
@@ -289,8 +281,6 @@ set_point2:
         Dim i As Integer
         Dim j As Integer
         Dim k As Integer
-        Dim aa As Integer
-        Dim bb As Integer
         Dim pos_num As Integer
         Dim cc As Integer
         Dim pos_num_string As String
@@ -299,13 +289,7 @@ set_point2:
         Dim aaa(4) As Integer
         Dim bbb(4) As Integer
         Dim flag As Integer
-        Dim flag2 As Integer
-        Dim w_c As Object
-        Dim ii As Integer
-        Dim jj As Integer
-        Dim ha_3 As Integer
-        Dim ha_1_5 As Integer
-        Dim ha_2_5 As Integer
+        Dim w_c As Integer
 
         If examine_flag = 1 Then
             addLogData("反省済み")
@@ -431,7 +415,6 @@ not_symmetric_ud:
 
     Public Sub get_ok_pos()         ' 勝てそうな手を選んでmm_pos,nn_posに代入する
         Dim j As Integer
-        Dim k As Integer
         Dim i As Integer
         Dim tmp_i As Integer
 
@@ -519,7 +502,6 @@ not_symmetric_ud:
     ''' </summary>
     Public Sub get_ok_count()      ' 現在の空所で禁止されていない酢はok_count　個ある
         Dim k As Integer
-        Dim i As Integer
         ok_count = 0
         For k = 1 To 9
             If (inhibit_num And (2 ^ (9 - k))) = 0 Then
@@ -778,11 +760,8 @@ not_symmetric_ud:
         regulation()
 
         Dim n As Integer
-        Dim i As Integer
-        Dim j As Integer
         ' mem_equal<-n
 
-        Dim m As Integer
 
         If mem_count = 0 Then
             Exit Sub
