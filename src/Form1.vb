@@ -489,7 +489,7 @@ GoToCompPrivate2:
 
         count_space()
 
-        If zero_count = 9 And alwaysRandom = True Then
+        If zero_count = SIZE_SIZE And alwaysRandom = True Then
             get_random_pos()
             addLogData("[設定] により、ランダムに打つ")
         ElseIf auto_flag = 1 And win_flag = 1 Then '自動盤形追加の階層ならば、その記憶によって勝てると分かれば
@@ -522,7 +522,7 @@ GoToCompPrivate2:
                     count_space()
 
                     ' Reverse search is skipped on an empty board.
-                    If zero_count = 9 Then
+                    If zero_count = SIZE_SIZE Then
                         '逆探索はしない
                     Else
                         reverse_search()

@@ -18,7 +18,7 @@ Module Module1_変数設定_初期化
     ''' <summary>
     ''' The step is 6 pixels larger than TILE_SIZE.
     ''' </summary>
-    Public Const TILE_STEP As Integer = 60 + 2
+    Public Const TILE_STEP As Integer = TILE_SIZE + 6
     Public Const LEFT_MERGIN As Integer = 12
     Public Const TOP_MERGIN As Integer = 12
     Public Const BD_SPACE As Integer = TILE_STEP

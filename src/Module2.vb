@@ -27,12 +27,12 @@ Module Module2
         ' -1000 in that case.
         wmm = 1000    'この大きな値は必ず書き込み発生
 
-        For i = 1 To 3
-            For j = 1 To 3
+        For i = 1 To BOARD_SIZE
+            For j = 1 To BOARD_SIZE
                 If bd(i, j, depth - 1) = 0 Then
                     'boardの復元
-                    For k = 1 To 3
-                        For m = 1 To 3
+                    For k = 1 To BOARD_SIZE
+                        For m = 1 To BOARD_SIZE
                             bd(k, m, depth) = bd(k, m, depth - 1)   '1手前の状態を記録する
                         Next m
                     Next k
@@ -74,11 +74,11 @@ Module Module2
 
         wmm = -1000
 
-        For i = 1 To 3
-            For j = 1 To 3
+        For i = 1 To BOARD_SIZE
+            For j = 1 To BOARD_SIZE
                 If bd(i, j, depth - 1) = 0 Then 'まだ誰の石もいないならば
-                    For k = 1 To 3
-                        For m = 1 To 3
+                    For k = 1 To BOARD_SIZE
+                        For m = 1 To BOARD_SIZE
                             bd(k, m, depth) = bd(k, m, depth - 1)   '1手前の状態を記録する
                         Next m
                     Next k
@@ -117,8 +117,8 @@ Module Module2
 
         ' At least one cell of layer 0 must be empty, or this loop never ends.
         Do
-            mm_pos = Int(Rnd() * 3) + 1
-            nn_pos = Int(Rnd() * 3) + 1
+            mm_pos = Int(Rnd() * BOARD_SIZE) + 1
+            nn_pos = Int(Rnd() * BOARD_SIZE) + 1
         Loop Until bd(mm_pos, nn_pos, 0) = 0
 
     End Sub
@@ -126,8 +126,8 @@ Module Module2
     Sub clear_board()
         Dim i, j As Integer
 
-        For i = 1 To 3
-            For j = 1 To 3
+        For i = 1 To BOARD_SIZE
+            For j = 1 To BOARD_SIZE
                 ' Only layer 0 is cleared. Search layers are copied from the layer before each
                 ' time before use.
                 bd(i, j, 0) = 0
@@ -163,7 +163,7 @@ Module Module2
             If judge9 = 1 Then Return 1
         End If
 
-        If nn = 3 Then
+        If nn = BOARD_SIZE Then
             judge9 = 1
             If judge1 = 1 Then Return 1
         End If
@@ -222,7 +222,7 @@ Module Module2
             If judge9 = 1 Then Return 1
         End If
 
-        If mm = 3 Then
+        If mm = BOARD_SIZE Then
             judge9 = 1
             If judge1 = 1 Then Return 1
         End If
@@ -354,8 +354,8 @@ Module Module2
         Dim i%, j%
 
         zero_count = 0
-        For i = 1 To 3
-            For j = 1 To 3
+        For i = 1 To BOARD_SIZE
+            For j = 1 To BOARD_SIZE
                 If bd(i, j, 0) = 0 Then zero_count = zero_count + 1
             Next j
         Next i
@@ -373,12 +373,12 @@ Module Module2
         best_count = 0   'best_countは最好手の数を数える。
         best_value = -1000  '最好値を初期化
 
-        For mm = 1 To 3
-            For nn = 1 To 3
+        For mm = 1 To BOARD_SIZE
+            For nn = 1 To BOARD_SIZE
                 If bd(mm, nn, 0) = 0 Then
                     'コンピュータの手を boardのコピーへ
-                    For i = 1 To 3
-                        For j = 1 To 3
+                    For i = 1 To BOARD_SIZE
+                        For j = 1 To BOARD_SIZE
                             bd(i, j, 1) = bd(i, j, 0)       'コピーを作る
                         Next j
                     Next i

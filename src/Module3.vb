@@ -57,8 +57,8 @@ Module Module3
         ' square is drawn at (x, y). Then the face is drawn 6 px up and left over it, and an inner
         ' fill leaves a 6-px rim on the face's top and left. The shadow shows only as a 6-px strip
         ' on the right and bottom, so it must be painted before the face.
-        For i = 1 To 3
-            For j = 0 To 4 Step 4
+        For i = 1 To BOARD_SIZE
+            For j = 0 To SIZE_PLUS Step SIZE_PLUS
                 g.FillRectangle(tileColor, BD_SPACE * j + BD_MERGIN, BD_SPACE * i + BD_MERGIN, TILE_SIZE, TILE_SIZE)
 
                 g.FillRectangle(whiteColor, BD_SPACE * j + BD_MERGIN - 6, BD_SPACE * i + BD_MERGIN - 6, TILE_SIZE, TILE_SIZE)
@@ -77,8 +77,8 @@ Module Module3
         Next i
 
         ' Here j is the column and i the row, so i = 0 and 4 are the top and bottom frame rows.
-        For j = 1 To 3
-            For i = 0 To 4 Step 4
+        For j = 1 To BOARD_SIZE
+            For i = 0 To SIZE_PLUS Step SIZE_PLUS
                 g.FillRectangle(tileColor, BD_SPACE * j + BD_MERGIN, BD_SPACE * i + BD_MERGIN, TILE_SIZE, TILE_SIZE)
 
                 g.FillRectangle(oldTileColor, BD_SPACE * j + BD_MERGIN - 6, BD_SPACE * i + BD_MERGIN - 6, TILE_SIZE, TILE_SIZE)
@@ -114,8 +114,8 @@ Module Module3
         Dim lineColor As Pen
         Dim i, j As Integer
 
-        For i = 1 To 3
-            For j = 1 To 3
+        For i = 1 To BOARD_SIZE
+            For j = 1 To BOARD_SIZE
                 Select Case bd(i, j, 0)
                 Case 0
                     ' The erase square starts at the face's offset corner, 6 px up and left, so a
@@ -185,11 +185,11 @@ Module Module3
 
         If humanOrComp = 1 Then
             For k = 1 To 5
-                For i = 0 To 4
-                    For j = 0 To 4
+                For i = 0 To SIZE_PLUS
+                    For j = 0 To SIZE_PLUS
                         ' Both indices run from 0 to 4, so bd must hold the frame ring around the
                         ' 3×3 play area in its first two dimensions.
-                        If bd(i, j, 0) = humanOrComp Or (i >= 1 And i <= 3 And j = 0) Or (i >= 1 And i <= 3 And j = 4) Then
+                        If bd(i, j, 0) = humanOrComp Or (i >= 1 And i <= BOARD_SIZE And j = 0) Or (i >= 1 And i <= BOARD_SIZE And j = SIZE_PLUS) Then
                             g.FillRectangle(tileColor, BD_SPACE * j + BD_MERGIN, BD_SPACE * i + BD_MERGIN, TILE_SIZE, TILE_SIZE)
 
                             g.FillRectangle(whiteColor, BD_SPACE * j + BD_MERGIN - 6, BD_SPACE * i + BD_MERGIN - 6, TILE_SIZE, TILE_SIZE)
@@ -211,9 +211,9 @@ Module Module3
                 ' no user input is handled while the flash runs.
                 Form1.PictureBox1.Refresh()
                 Threading.Thread.Sleep(100)
-                For i = 0 To 4
-                    For j = 0 To 4
-                        If bd(i, j, 0) = humanOrComp Or (i >= 1 And i <= 3 And j = 0) Or (i >= 1 And i <= 3 And j = 4) Then
+                For i = 0 To SIZE_PLUS
+                    For j = 0 To SIZE_PLUS
+                        If bd(i, j, 0) = humanOrComp Or (i >= 1 And i <= BOARD_SIZE And j = 0) Or (i >= 1 And i <= BOARD_SIZE And j = SIZE_PLUS) Then
                             g.FillRectangle(tileColor, BD_SPACE * j + BD_MERGIN, BD_SPACE * i + BD_MERGIN, TILE_SIZE, TILE_SIZE)
 
                             ' The second frame of each round repaints the same tiles in the other
@@ -240,9 +240,9 @@ Module Module3
             Next k
         Else
             For k = 1 To 5
-                For i = 0 To 4
-                    For j = 0 To 4
-                        If bd(i, j, 0) = humanOrComp Or (j >= 1 And j <= 3 And i = 0) Or (j >= 1 And j <= 3 And i = 4) Then
+                For i = 0 To SIZE_PLUS
+                    For j = 0 To SIZE_PLUS
+                        If bd(i, j, 0) = humanOrComp Or (j >= 1 And j <= BOARD_SIZE And i = 0) Or (j >= 1 And j <= BOARD_SIZE And i = SIZE_PLUS) Then
                             g.FillRectangle(tileColor, BD_SPACE * j + BD_MERGIN, BD_SPACE * i + BD_MERGIN, TILE_SIZE, TILE_SIZE)
 
                             g.FillRectangle(oldTileColor, BD_SPACE * j + BD_MERGIN - 6, BD_SPACE * i + BD_MERGIN - 6, TILE_SIZE, TILE_SIZE)
@@ -263,9 +263,9 @@ Module Module3
                 Next i
                 Form1.PictureBox1.Refresh()
                 Threading.Thread.Sleep(100)
-                For i = 0 To 4
-                    For j = 0 To 4
-                        If bd(i, j, 0) = humanOrComp Or (j >= 1 And j <= 3 And i = 0) Or (j >= 1 And j <= 3 And i = 4) Then
+                For i = 0 To SIZE_PLUS
+                    For j = 0 To SIZE_PLUS
+                        If bd(i, j, 0) = humanOrComp Or (j >= 1 And j <= BOARD_SIZE And i = 0) Or (j >= 1 And j <= BOARD_SIZE And i = SIZE_PLUS) Then
                             g.FillRectangle(tileColor, BD_SPACE * j + BD_MERGIN, BD_SPACE * i + BD_MERGIN, TILE_SIZE, TILE_SIZE)
 
                             g.FillRectangle(whiteColor, BD_SPACE * j + BD_MERGIN - 6, BD_SPACE * i + BD_MERGIN - 6, TILE_SIZE, TILE_SIZE)
@@ -460,8 +460,8 @@ Module Module3
         Form2.RichTextBox1.SelectionColor = Color.White
         Form2.RichTextBox1.AppendText(vbCrLf)
 
-        For i = 1 To 3
-            For j = 1 To 3
+        For i = 1 To BOARD_SIZE
+            For j = 1 To BOARD_SIZE
 
                 If bd(i, j, depth) = 2 Then
                     Form2.RichTextBox1.SelectionColor = Color.Blue

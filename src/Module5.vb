@@ -14,11 +14,11 @@ Module Module5_先読み処理
         Dim B As Integer
         Dim eval As Integer
 
-        For m = 1 To 3
-            For n = 1 To 3
+        For m = 1 To BOARD_SIZE
+            For n = 1 To BOARD_SIZE
                 If bd(m, n, 0) = 0 Then
-                    For A = 1 To 3
-                        For B = 1 To 3
+                    For A = 1 To BOARD_SIZE
+                        For B = 1 To BOARD_SIZE
                             ' Each trial works on layer 1, so it is refilled from layer 0 before
                             ' every candidate square.
                             bd(A, B, 1) = bd(A, B, 0)
@@ -75,11 +75,11 @@ Module Module5_先読み処理
         Dim is_ko As Integer
         is_ko = 1
 
-        For m = 1 To 3
-            For n = 1 To 3
+        For m = 1 To BOARD_SIZE
+            For n = 1 To BOARD_SIZE
                 If bd(m, n, 0) = 0 Then
-                    For A = 1 To 3
-                        For B = 1 To 3
+                    For A = 1 To BOARD_SIZE
+                        For B = 1 To BOARD_SIZE
                             bd(A, B, 1) = bd(A, B, 0)
                         Next B
                     Next A
@@ -154,8 +154,8 @@ Module Module5_先読み処理
         Form1.Enabled = False
         Form2.Enabled = False
 
-        For m = 1 To 3
-            For n = 1 To 3
+        For m = 1 To BOARD_SIZE
+            For n = 1 To BOARD_SIZE
 
                 ' A break request is only checked between squares, not inside eval_comp.
                 If break_flag <> 0 Then
@@ -177,8 +177,8 @@ Module Module5_先読み処理
                     If (rev_pattern(n, m) = 1) Then
                         eval = 0
                     Else
-                        For A = 1 To 3
-                            For B = 1 To 3
+                        For A = 1 To BOARD_SIZE
+                            For B = 1 To BOARD_SIZE
                                 bd(A, B, 1) = bd(A, B, 0)
                             Next B
                         Next A

@@ -61,8 +61,8 @@ set_point:
         Dim i As Integer
         Dim j As Integer
         Dim k As Integer
-        Dim bd_real(,) As Integer = New Integer(3, 3) {}
-        Dim bd_tmp(,) As Integer = New Integer(3, 3) {}
+        Dim bd_real(,) As Integer = New Integer(BOARD_SIZE, BOARD_SIZE) {}
+        Dim bd_tmp(,) As Integer = New Integer(BOARD_SIZE, BOARD_SIZE) {}
         Dim d As Integer
 
         If mem_count = 0 Then
@@ -71,16 +71,16 @@ set_point:
             Exit Sub
         End If
 
-        For i = 1 To 3
-            For j = 1 To 3
+        For i = 1 To BOARD_SIZE
+            For j = 1 To BOARD_SIZE
                 bd_real(i, j) = bd(i, j, 0)
             Next j
         Next i
 
         ' bd_tmp is bd_real transposed, rows becoming columns, with stones 1 and 2 exchanged;
         ' empty cells stay 0.
-        For i = 1 To 3
-            For j = 1 To 3
+        For i = 1 To BOARD_SIZE
+            For j = 1 To BOARD_SIZE
                 If bd_real(j, i) = 1 Then bd_tmp(i, j) = 2
                 If bd_real(j, i) = 2 Then bd_tmp(i, j) = 1
                 If bd_real(j, i) = 0 Then bd_tmp(i, j) = 0
@@ -88,11 +88,11 @@ set_point:
         Next i
 
 
-        For i = 1 To 3
-            For j = 1 To 3
+        For i = 1 To BOARD_SIZE
+            For j = 1 To BOARD_SIZE
                 rev_pattern(i, j) = 0
-                For m = 1 To 3
-                    For n = 1 To 3
+                For m = 1 To BOARD_SIZE
+                    For n = 1 To BOARD_SIZE
                         ' The board is reloaded for every candidate because the trial stone and
                         ' remove_comp change bd.
                         bd(m, n, 0) = bd_tmp(m, n)
@@ -135,8 +135,8 @@ set_point:
         nn_pos = 0
 set_point2:
         ' Both paths reach here, so bd always ends as it started.
-        For m = 1 To 3
-            For n = 1 To 3
+        For m = 1 To BOARD_SIZE
+            For n = 1 To BOARD_SIZE
                 bd(m, n, 0) = bd_real(m, n)
             Next n
         Next m
@@ -155,18 +155,18 @@ set_point2:
         ' mm_pos and nn_pos are real board coordinates here; the same flip as ptn_type maps them
         ' onto the canonical board.
         If ptn_type = 1 Then
-            n = 3 - n + 1
+            n = BOARD_SIZE - n + 1
         ElseIf ptn_type = 2 Then
-            j = 3 - j + 1
+            j = BOARD_SIZE - j + 1
         ElseIf ptn_type = 3 Then
-            j = 3 - j + 1
-            n = 3 - n + 1
+            j = BOARD_SIZE - j + 1
+            n = BOARD_SIZE - n + 1
         Else
             ' ptn_type=0のとき
         End If
 
         ' Cells are numbered row by row from 1 to 9; row 2, column 3 gives 3*1+3 = 6.
-        hit_inh_pos(hit_count) = 3 * (j - 1) + n
+        hit_inh_pos(hit_count) = BOARD_SIZE * (j - 1) + n
         hit_count = hit_count + 1
     End Sub
 
@@ -285,7 +285,7 @@ set_point2:
         Dim cc As Integer
         Dim pos_num_string As String
         Dim pos_prv_num As Integer
-        Dim hyouko(,) As Integer = New Integer(3, 3) {}
+        Dim hyouko(,) As Integer = New Integer(BOARD_SIZE, BOARD_SIZE) {}
         Dim aaa(4) As Integer
         Dim bbb(4) As Integer
         Dim flag As Integer
@@ -307,8 +307,8 @@ set_point2:
             addLogData("　元 番号= " & (i + 1).ToString & " " & Right("000000000" & Convert.ToString(mem_inhibit(i), 2), 9))
             m = 0
             n = mem_pattern(i)
-            For j = 1 To 3
-                For k = 1 To 3
+            For j = 1 To BOARD_SIZE
+                For k = 1 To BOARD_SIZE
                     ' Digits come out least significant first, so hyouko is the stored board
                     ' turned 180 degrees; that does not change which mirror symmetries it has.
                     m = n Mod 4
@@ -325,44 +325,44 @@ set_point2:
 
             ' Cell number back to row and column; cell 6 gives row Int(5/3)+1 = 2 and column 5 Mod
             ' 3+1 = 3.
-            aaa(0) = Int((hit_inh_pos(hit_count - 1) - 1) / 3) + 1
-            bbb(0) = (hit_inh_pos(hit_count - 1) - 1) Mod 3 + 1
+            aaa(0) = Int((hit_inh_pos(hit_count - 1) - 1) / BOARD_SIZE) + 1
+            bbb(0) = (hit_inh_pos(hit_count - 1) - 1) Mod BOARD_SIZE + 1
             pos_num = 0
-            For j = 1 To 3
+            For j = 1 To BOARD_SIZE
                 ' Int(1 + 0.5) is 1, so only column 1 is compared with column 3; the middle column
                 ' is its own mirror.
                 For k = 1 To Int(1 + 0.5)
-                    If hyouko(j, k) <> hyouko(j, 3 - k + 1) Then
+                    If hyouko(j, k) <> hyouko(j, BOARD_SIZE - k + 1) Then
                         GoTo not_symmetric_lr
                     End If
                 Next k
             Next j
             pos_num = 1
             aaa(1) = aaa(0)
-            bbb(1) = 3 - bbb(0) + 1
+            bbb(1) = BOARD_SIZE - bbb(0) + 1
 not_symmetric_lr:
             flag = 0
-            For k = 1 To 3
+            For k = 1 To BOARD_SIZE
                 For j = 1 To Int(1 + 0.5)
-                    If hyouko(j, k) <> hyouko(3 - j + 1, k) Then
+                    If hyouko(j, k) <> hyouko(BOARD_SIZE - j + 1, k) Then
                         GoTo not_symmetric_ud
                     End If
                 Next j
             Next k
             flag = 1
-            aaa(2) = 3 - aaa(0) + 1
+            aaa(2) = BOARD_SIZE - aaa(0) + 1
             bbb(2) = bbb(0)
 not_symmetric_ud:
             If pos_num = 1 And flag = 1 Then
-                aaa(3) = 3 - aaa(0) + 1
-                bbb(3) = 3 - bbb(0) + 1
+                aaa(3) = BOARD_SIZE - aaa(0) + 1
+                bbb(3) = BOARD_SIZE - bbb(0) + 1
             End If
 
             pos_num_string = ""
             pos_prv_num = 0
             For k = 0 To 3
                 ' Unused slots stay 0 and give (0-1)*3+0 = -3, so they are skipped.
-                cc = (aaa(k) - 1) * 3 + bbb(k)
+                cc = (aaa(k) - 1) * BOARD_SIZE + bbb(k)
                 If cc > 0 Then
                     ' Only a repeat of the previous cell is dropped from the log, as when a
                     ' middle-column move mirrors onto itself; the Or makes repeats harmless.
@@ -371,7 +371,7 @@ not_symmetric_ud:
                         pos_prv_num = cc
                     End If
                     ' Cell 1 is bit 256 and cell 9 is bit 1, the same order get_ok_count reads.
-                    mem_inhibit(i) = mem_inhibit(i) Or (2 ^ (9 - cc))
+                    mem_inhibit(i) = mem_inhibit(i) Or (2 ^ (SIZE_SIZE - cc))
                 End If
             Next k
             addLogData("　追加禁止点 " & pos_num_string)
@@ -424,15 +424,15 @@ not_symmetric_ud:
         ' A positive tmp1 is a recorded win; a recorded loss is also replayed when auto_type and
         ' tmp_auto_type are both 1, hence Math.Abs.
         If tmp1 > 0 Or (tmp1 <> 0 And auto_type = 1 And tmp_auto_type = 1) Then        ' LPが勝つ
-            If (inhibit_num And (2 ^ (9 - Math.Abs(tmp1)))) = 0 Then        ' まだ禁止になっていない
+            If (inhibit_num And (2 ^ (SIZE_SIZE - Math.Abs(tmp1)))) = 0 Then        ' まだ禁止になっていない
                 ' 勝つ手はまだ禁止になっていない
                 ' 勝つ手を打つ
-                mm_pos = Int((Math.Abs(tmp1) - 1) / 3) + 1
-                nn_pos = (Math.Abs(tmp1) - 1) Mod 3 + 1
+                mm_pos = Int((Math.Abs(tmp1) - 1) / BOARD_SIZE) + 1
+                nn_pos = (Math.Abs(tmp1) - 1) Mod BOARD_SIZE + 1
                 If tmp1 < 0 Then
-                    addLogData("前回負けた手を打つ " & (3 * (mm_pos - 1) + nn_pos))
+                    addLogData("前回負けた手を打つ " & (BOARD_SIZE * (mm_pos - 1) + nn_pos))
                 Else
-                    addLogData("前回勝った手を打つ " & (3 * (mm_pos - 1) + nn_pos))
+                    addLogData("前回勝った手を打つ " & (BOARD_SIZE * (mm_pos - 1) + nn_pos))
                 End If
             Else
                 ' 勝つ手は禁止になっているので
@@ -442,17 +442,17 @@ not_symmetric_ud:
                 mm_pos = ok_mm(tmp_i)
                 nn_pos = ok_nn(tmp_i)
                 If tmp1 < 0 Then
-                    addLogData("前回負けた手は禁止済み。非禁止点にランダムに打つ " & (3 * (mm_pos - 1) + nn_pos))
+                    addLogData("前回負けた手は禁止済み。非禁止点にランダムに打つ " & (BOARD_SIZE * (mm_pos - 1) + nn_pos))
                 Else
-                    addLogData("前回勝った手は禁止済み。非禁止点にランダムに打つ " & (3 * (mm_pos - 1) + nn_pos))
+                    addLogData("前回勝った手は禁止済み。非禁止点にランダムに打つ " & (BOARD_SIZE * (mm_pos - 1) + nn_pos))
                 End If
             End If
 
         Else    'LPが負けるか（その手を避ける）、記録にない
             If tmp1 < 0 Then        ' LPが負ける
                 ' その手を避ける
-                i = Int((Math.Abs(tmp1) - 1) / 3) + 1
-                j = (Math.Abs(tmp1) - 1) Mod 3 + 1
+                i = Int((Math.Abs(tmp1) - 1) / BOARD_SIZE) + 1
+                j = (Math.Abs(tmp1) - 1) Mod BOARD_SIZE + 1
                 If ok_count > 1 Then
                     ' With ok_count above 1 another allowed cell exists, so the loop ends; with
                     ' one allowed cell it is played even if it lost before.
@@ -461,22 +461,22 @@ not_symmetric_ud:
                         mm_pos = ok_mm(tmp_i)
                         nn_pos = ok_nn(tmp_i)
                     Loop While (mm_pos = i And nn_pos = j)
-                    addLogData("前回負けた手以外を打つ " & (3 * (mm_pos - 1) + nn_pos))
+                    addLogData("前回負けた手以外を打つ " & (BOARD_SIZE * (mm_pos - 1) + nn_pos))
                 Else
                     tmp_i = Int(Rnd() * ok_count)
                     mm_pos = ok_mm(tmp_i)
                     nn_pos = ok_nn(tmp_i)
                     If mm_pos = i And nn_pos = j Then
-                        addLogData("前回負けた手だが、他はすべて禁止状態 " & (3 * (mm_pos - 1) + nn_pos))
+                        addLogData("前回負けた手だが、他はすべて禁止状態 " & (BOARD_SIZE * (mm_pos - 1) + nn_pos))
                     Else
-                        addLogData("ここ以外はすべて禁止状態 " & (3 * (mm_pos - 1) + nn_pos))
+                        addLogData("ここ以外はすべて禁止状態 " & (BOARD_SIZE * (mm_pos - 1) + nn_pos))
                     End If
                 End If
             Else    ' 記録にない
                 tmp_i = Int(Rnd() * ok_count)
                 mm_pos = ok_mm(tmp_i)
                 nn_pos = ok_nn(tmp_i)
-                addLogData("勝敗情報なし。非禁止点にランダムに打つ " & (3 * (mm_pos - 1) + nn_pos))
+                addLogData("勝敗情報なし。非禁止点にランダムに打つ " & (BOARD_SIZE * (mm_pos - 1) + nn_pos))
             End If
         End If
 
@@ -484,12 +484,12 @@ not_symmetric_ud:
         If ptn_type = 1 Then
             ' Positions so far are canonical; the same flip as ptn_type maps them back to the real
             ' board, since each flip undoes itself.
-            nn_pos = 3 - nn_pos + 1
+            nn_pos = BOARD_SIZE - nn_pos + 1
         ElseIf ptn_type = 2 Then
-            mm_pos = 3 - mm_pos + 1
+            mm_pos = BOARD_SIZE - mm_pos + 1
         ElseIf ptn_type = 3 Then
-            mm_pos = 3 - mm_pos + 1
-            nn_pos = 3 - nn_pos + 1
+            mm_pos = BOARD_SIZE - mm_pos + 1
+            nn_pos = BOARD_SIZE - nn_pos + 1
         Else
             ' ptn_type=0のときは変換は不要
         End If
@@ -503,10 +503,10 @@ not_symmetric_ud:
     Public Sub get_ok_count()      ' 現在の空所で禁止されていない酢はok_count　個ある
         Dim k As Integer
         ok_count = 0
-        For k = 1 To 9
-            If (inhibit_num And (2 ^ (9 - k))) = 0 Then
-                ok_mm(ok_count) = Int((k - 1) / 3) + 1
-                ok_nn(ok_count) = (k - 1) Mod 3 + 1
+        For k = 1 To SIZE_SIZE
+            If (inhibit_num And (2 ^ (SIZE_SIZE - k))) = 0 Then
+                ok_mm(ok_count) = Int((k - 1) / BOARD_SIZE) + 1
+                ok_nn(ok_count) = (k - 1) Mod BOARD_SIZE + 1
                 ok_count = ok_count + 1
             End If
         Next k
@@ -526,8 +526,8 @@ not_symmetric_ud:
             Case 0
                 ' 左上隅
                 k = 8
-                For i = 1 To 3
-                    For j = 1 To 3
+                For i = 1 To BOARD_SIZE
+                    For j = 1 To BOARD_SIZE
                         inhibit_num = inhibit_num + inh_matrix(i, j) * (2 ^ k)
                         k = k - 1
                     Next j
@@ -535,8 +535,8 @@ not_symmetric_ud:
             Case 1
                 ' 右上隅
                 k = 8
-                For i = 1 To 3
-                    For j = 3 To 1 Step -1
+                For i = 1 To BOARD_SIZE
+                    For j = BOARD_SIZE To 1 Step -1
                         inhibit_num = inhibit_num + inh_matrix(i, j) * (2 ^ k)
                         k = k - 1
                     Next j
@@ -544,8 +544,8 @@ not_symmetric_ud:
             Case 2
                 ' 左下隅
                 k = 8
-                For i = 3 To 1 Step -1
-                    For j = 1 To 3
+                For i = BOARD_SIZE To 1 Step -1
+                    For j = 1 To BOARD_SIZE
                         inhibit_num = inhibit_num + inh_matrix(i, j) * (2 ^ k)
                         k = k - 1
                     Next j
@@ -553,8 +553,8 @@ not_symmetric_ud:
             Case 3
                 ' 右下隅
                 k = 8
-                For i = 3 To 1 Step -1
-                    For j = 3 To 1 Step -1
+                For i = BOARD_SIZE To 1 Step -1
+                    For j = BOARD_SIZE To 1 Step -1
                         inhibit_num = inhibit_num + inh_matrix(i, j) * (2 ^ k)
                         k = k - 1
                     Next j
@@ -570,18 +570,18 @@ not_symmetric_ud:
         Select Case ptn_type
             Case 1
                 ' 右上隅
-                nn_pos = 3 - nn_pos + 1
+                nn_pos = BOARD_SIZE - nn_pos + 1
             Case 2
                 ' 左下隅
-                mm_pos = 3 - mm_pos + 1
+                mm_pos = BOARD_SIZE - mm_pos + 1
             Case 3
                 ' 右下隅
-                mm_pos = 3 - mm_pos + 1
-                nn_pos = 3 - nn_pos + 1
+                mm_pos = BOARD_SIZE - mm_pos + 1
+                nn_pos = BOARD_SIZE - nn_pos + 1
         End Select
         Dim tmp_inh_pos As Integer
-        tmp_inh_pos = 3 * (mm_pos - 1) + nn_pos
-        inhibit_num = inhibit_num Or (2 ^ (9 - tmp_inh_pos))
+        tmp_inh_pos = BOARD_SIZE * (mm_pos - 1) + nn_pos
+        inhibit_num = inhibit_num Or (2 ^ (SIZE_SIZE - tmp_inh_pos))
     End Sub
 
     ''' <summary>
@@ -604,8 +604,8 @@ not_symmetric_ud:
         ' Each cell, 0 to 2, is one base-4 digit with cell (1,1) the highest; the largest code,
         ' all cells 2, is 2*(4^9-1)/3 = 174762.
         k = 8
-        For i = 1 To 3
-            For j = 1 To 3
+        For i = 1 To BOARD_SIZE
+            For j = 1 To BOARD_SIZE
                 ptn(0) = ptn(0) + bd(i, j, 0) * (4 ^ k)
                 k = k - 1
             Next j
@@ -613,8 +613,8 @@ not_symmetric_ud:
 
         ptn(1) = 0
         k = 8
-        For i = 1 To 3
-            For j = 3 To 1 Step -1
+        For i = 1 To BOARD_SIZE
+            For j = BOARD_SIZE To 1 Step -1
                 ptn(1) = ptn(1) + bd(i, j, 0) * (4 ^ k)
                 k = k - 1
             Next j
@@ -622,8 +622,8 @@ not_symmetric_ud:
 
         ptn(2) = 0
         k = 8
-        For i = 3 To 1 Step -1
-            For j = 1 To 3
+        For i = BOARD_SIZE To 1 Step -1
+            For j = 1 To BOARD_SIZE
                 ptn(2) = ptn(2) + bd(i, j, 0) * (4 ^ k)
                 k = k - 1
             Next j
@@ -631,8 +631,8 @@ not_symmetric_ud:
 
         ptn(3) = 0
         k = 8
-        For i = 3 To 1 Step -1
-            For j = 3 To 1 Step -1
+        For i = BOARD_SIZE To 1 Step -1
+            For j = BOARD_SIZE To 1 Step -1
                 ptn(3) = ptn(3) + bd(i, j, 0) * (4 ^ k)
                 k = k - 1
             Next j
@@ -657,7 +657,7 @@ not_symmetric_ud:
         Dim i As Integer
         Dim j As Integer
         Dim k As Integer
-        Dim rev_bd(,) As Integer = New Integer(3, 3) {}
+        Dim rev_bd(,) As Integer = New Integer(BOARD_SIZE, BOARD_SIZE) {}
         Dim m As Integer
         Dim n As Integer
 
@@ -666,14 +666,14 @@ not_symmetric_ud:
             Exit Sub
         End If
 
-        For i = 1 To 3
-            For j = 1 To 3
+        For i = 1 To BOARD_SIZE
+            For j = 1 To BOARD_SIZE
                 rev_bd(i, j) = bd(i, j, 0)
             Next j
         Next i
 
-        For i = 1 To 3
-            For j = 1 To 3
+        For i = 1 To BOARD_SIZE
+            For j = 1 To BOARD_SIZE
                 k = rev_bd(i, j)
                 m = 0
                 If k = 1 Then m = 2
@@ -701,8 +701,8 @@ not_symmetric_ud:
         mm_pos = nn_pos
         nn_pos = n
 
-        For i = 1 To 3
-            For j = 1 To 3
+        For i = 1 To BOARD_SIZE
+            For j = 1 To BOARD_SIZE
                 bd(i, j, 0) = rev_bd(i, j)
             Next j
         Next i
@@ -729,8 +729,8 @@ not_symmetric_ud:
             coloringNum = 7
             Exit Sub
         End If
-        For i = 1 To 3
-            For j = 1 To 3
+        For i = 1 To BOARD_SIZE
+            For j = 1 To BOARD_SIZE
                 ' Any nonzero stone marks the cell as 1.
                 If bd(i, j, 0) Then
                     inh_matrix(i, j) = 1
