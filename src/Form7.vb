@@ -24,7 +24,7 @@ Public Class Form7
             fileno = FreeFile()
             FileOpen(fileno, fileName, OpenMode.Input, OpenAccess.Default, OpenShare.Default)
             Dim str As String = ""
-            While Not EOF(1)
+            While Not EOF(fileno)
                 ' LineInput drops the line ending, so CRLF is added back for the multiline box.
                 str &= LineInput(fileno) & vbCrLf
             End While

@@ -20,7 +20,7 @@ Module Module4_ファイル操作
             file_path = file_path & "\"
         End If
 
-        mem_file_path = file_path & "tlwin3.tl3"
+        mem_file_path = file_path & FILENAME
 
         Dim sw As IO.StreamWriter
         ' False overwrites any existing file. The system default code page matches the encoding
@@ -37,7 +37,7 @@ Module Module4_ファイル操作
         addLogData("データ書き込み中")
         writing_flag = 1
         ' load_mem_file compares this header line exactly and resets the settings if it differs.
-        sw.WriteLine("memory file for TLWIN3")
+        sw.WriteLine(ID_STRING)
         sw.WriteLine(game_count)
         sw.WriteLine(mem_count)
         sw.WriteLine(win_count_human)
@@ -95,7 +95,7 @@ Module Module4_ファイル操作
             file_path = file_path & "\"
         End If
 
-        mem_file_path = file_path & "tlwin3.tl3"
+        mem_file_path = file_path & FILENAME
 
         ' With no memory file, the settings are initialized even when the dialog answer closes
         ' Form1.
@@ -120,7 +120,7 @@ Module Module4_ファイル操作
             ' ファイルを1行ずつ読み込む
             ' (次の行がない時はNothingになる)
             a = sr.ReadLine.ToString
-            If a <> "memory file for TLWIN3" Then
+            If a <> ID_STRING Then
                 sr.Close()
                 MessageBox.Show("3x3 TileGame のメモリーファイルではありません。設定を初期化します　　", "TileGame", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 initialize()

@@ -293,7 +293,7 @@ Module Module5_先読み処理
 
             ' The new pattern goes at the last index, which is mem_count - 1 after the increment.
             mem_count = mem_count + 1
-            If mem_count > 1000000 Then
+            If mem_count > MAXDATA Then
                 MsgBox("これ以上データを追加できません.再起動後、記録データの整理を行ってください")
             End If
             mem_equal = mem_count - 1

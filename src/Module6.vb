@@ -109,9 +109,8 @@ set_point:
                             ' Marks any candidate whose resulting position is known, forced loss
                             ' or not.
                             rev_pattern(i, j) = 1
-                            ' 511 is all nine bits set, meaning every move in that stored position
-                            ' is forbidden.
-                            If mem_inhibit(k) = 511 Then
+                            ' ALL_INHIBIT means every move in that stored position is forbidden.
+                            If mem_inhibit(k) = ALL_INHIBIT Then
                                 'HUMの必勝盤形を見つけた
                                 d = mm_pos
                                 mm_pos = nn_pos
@@ -382,7 +381,7 @@ not_symmetric_ud:
             hit_count = hit_count - 1
             changed_ptn = changed_ptn + 1
             '再びすべて禁止で負けたら
-            If mem_inhibit(i) = 511 And hit_count > 0 Then      '  Rev_Bd()を分析して必勝の盤形を発見した場合のみあり得る
+            If mem_inhibit(i) = ALL_INHIBIT And hit_count > 0 Then      '  Rev_Bd()を分析して必勝の盤形を発見した場合のみあり得る
                 coloringNum = 6
                 addLogData("この盤形は必敗　一つ手前の手を反省")
                 coloringNum = w_c
@@ -682,8 +681,8 @@ not_symmetric_ud:
             Next j
         Next i
 
-        ' The hit, tmp_ and hum_ arrays must all hold at least 101 elements.
-        For i = 0 To 100
+        ' The hit, tmp_ and hum_ arrays all run to MAX_TURN.
+        For i = 0 To MAX_TURN
             tmp_hit_mem_num(i) = hit_mem_num(i)
             hit_mem_num(i) = hum_hit_mem_num(i)
             tmp_hit_inh_pos(i) = hit_inh_pos(i)
@@ -707,7 +706,7 @@ not_symmetric_ud:
             Next j
         Next i
 
-        For i = 0 To 100
+        For i = 0 To MAX_TURN
             hum_hit_mem_num(i) = hit_mem_num(i)
             hit_mem_num(i) = tmp_hit_mem_num(i)
             hum_hit_inh_pos(i) = hit_inh_pos(i)
