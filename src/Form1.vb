@@ -238,31 +238,31 @@ GoToCompPrivate:
                     old_renshou_count = renshou_count
                     renshou_count = 1
                 End If
-                Dim LB As String
+                Dim streak_message As String
                 Select Case renshou_count
                     Case 1
-                        LB = ""
+                        streak_message = ""
                     Case 2
-                        LB = "　　　　　 連敗かあ"
+                        streak_message = "　　　　　 連敗かあ"
                     Case 3
-                        LB = "　　 ３連敗　勝てないなあ"
+                        streak_message = "　　 ３連敗　勝てないなあ"
                     Case 4
-                        LB = "　　　  ４連敗　あれぇ？"
+                        streak_message = "　　　  ４連敗　あれぇ？"
                     Case 5
-                        LB = "　　 ５連敗　全然勝てない"
+                        streak_message = "　　 ５連敗　全然勝てない"
                     Case 6
-                        LB = "　　　　 ６連敗　うーん"
+                        streak_message = "　　　　 ６連敗　うーん"
                     Case 7
-                        LB = "　　７連敗　ええ！ どうして"
+                        streak_message = "　　７連敗　ええ！ どうして"
                     Case 8
-                        LB = "　　　 ８連敗　ああ～～　"
+                        streak_message = "　　　 ８連敗　ああ～～　"
                     Case 9
-                        LB = " ９連敗　いやになってきたな…"
+                        streak_message = " ９連敗　いやになってきたな…"
                     Case Else
-                        LB = "    　" + renshou_count.ToString + " 連敗　…………"
+                        streak_message = "    　" + renshou_count.ToString + " 連敗　…………"
                 End Select
 
-                draw_message("　　　　あなたの勝ちです", LB)
+                draw_message("　　　　あなたの勝ちです", streak_message)
                 blinkAll(1)
 
                 coloringNum = 7
@@ -367,38 +367,38 @@ GoToCompPrivate2:
                     old_renshou_count = renshou_count
                     renshou_count = -1
                 End If
-                Dim LB As String
+                Dim streak_message As String
                 Select Case renshou_count
                     Case -1
                         ' This message is shown only when the win ends a human streak of 3 or
                         ' more.
                         If old_renshou_count >= 3 Then
-                            LB = "　　　　ふう、やっと勝てた"
+                            streak_message = "　　　　ふう、やっと勝てた"
                         Else
-                            LB = ""
+                            streak_message = ""
                         End If
                     Case -2
-                        LB = "　　　　  連勝ですね"
+                        streak_message = "　　　　  連勝ですね"
                     Case -3
-                        LB = "　　　　　  ３連勝"
+                        streak_message = "　　　　　  ３連勝"
                     Case -4
-                        LB = " ４連勝 ちょっと強くなったかな"
+                        streak_message = " ４連勝 ちょっと強くなったかな"
                     Case -5
-                        LB = "　　　　　 ５連勝だ！"
+                        streak_message = "　　　　　 ５連勝だ！"
                     Case -6
-                        LB = "　　　　　 ６連勝！！"
+                        streak_message = "　　　　　 ６連勝！！"
                     Case -7
-                        LB = " ７連勝　わたしすごいでしょう"
+                        streak_message = " ７連勝　わたしすごいでしょう"
                     Case -8
-                        LB = "　　　 ８連勝　いいのかな"
+                        streak_message = "　　　 ８連勝　いいのかな"
                     Case -9
-                        LB = "　　 ９連勝　疲れてるの？"
+                        streak_message = "　　 ９連勝　疲れてるの？"
                     Case Else
                         ' The count is negated so the streak is shown as a positive number.
-                        LB = "　　　" + (0 - renshou_count).ToString + " 連勝　…………"
+                        streak_message = "　　　" + (0 - renshou_count).ToString + " 連勝　…………"
                 End Select
 
-                draw_message("　　　　わたしの勝ちです", LB)
+                draw_message("　　　　わたしの勝ちです", streak_message)
                 blinkAll(2)
 
                 coloringNum = 1

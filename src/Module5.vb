@@ -136,9 +136,7 @@ Module Module5_先読み処理
         Dim B As Integer
         Dim eval As Integer
         Dim branch As Integer
-        Dim i As Integer
-        Dim j As Integer
-        Dim k As Integer
+        Dim saved_coloring As Integer
         branch = 0
 
         count_space()
@@ -209,10 +207,10 @@ Module Module5_先読み処理
                     If eval > 0 Then
                         mm_pos = m
                         nn_pos = n
-                        i = coloringNum
+                        saved_coloring = coloringNum
                         coloringNum = 6
                         addLogData(" 必勝手発見")
-                        coloringNum = i
+                        coloringNum = saved_coloring
                         If win_flag = 0 Then
                             set_mem_winhit()
                             win_flag = 1
@@ -260,10 +258,10 @@ Module Module5_先読み処理
         get_best_pos()
 
         If best_value > 0 Then
-            j = coloringNum
+            saved_coloring = coloringNum
             coloringNum = 6
             addLogData(":必勝手発見")
-            coloringNum = j
+            coloringNum = saved_coloring
             If win_flag = 0 Then
                 set_mem_winhit()
                 win_flag = 1
@@ -274,10 +272,10 @@ Module Module5_先読み処理
             End If
 
         ElseIf best_value < 0 Then
-            k = coloringNum
+            saved_coloring = coloringNum
             coloringNum = 6
             addLogData(" 必敗")
-            coloringNum = k
+            coloringNum = saved_coloring
             If win_flag = 0 Then
                 set_mem_winhit_xx()
                 win_flag = 1

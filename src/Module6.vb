@@ -280,15 +280,15 @@ set_point2:
         Dim i As Integer
         Dim j As Integer
         Dim k As Integer
-        Dim pos_num As Integer
+        Dim symmetric_lr As Integer
         Dim cc As Integer
         Dim pos_num_string As String
         Dim pos_prv_num As Integer
-        Dim hyouko(,) As Integer = New Integer(BOARD_SIZE, BOARD_SIZE) {}
-        Dim aaa(4) As Integer
-        Dim bbb(4) As Integer
-        Dim flag As Integer
-        Dim w_c As Integer
+        Dim mem_bd(,) As Integer = New Integer(BOARD_SIZE, BOARD_SIZE) {}
+        Dim inh_mm(4) As Integer
+        Dim inh_nn(4) As Integer
+        Dim symmetric_ud As Integer
+        Dim saved_coloring As Integer
 
         If examine_flag = 1 Then
             addLogData("反省済み")
@@ -297,10 +297,10 @@ set_point2:
 
         ' With no recorded move there is nothing to forbid and examine_flag stays unchanged.
         If hit_count < 1 Then Exit Sub
-        w_c = coloringNum
+        saved_coloring = coloringNum
         coloringNum = 6
         addLogData("反省")
-        coloringNum = w_c
+        coloringNum = saved_coloring
         Do
             i = hit_mem_num(hit_count - 1)
             addLogData("　元 番号= " & (i + 1).ToString & " " & Right("000000000" & Convert.ToString(mem_inhibit(i), 2), 9))
@@ -308,60 +308,60 @@ set_point2:
             n = mem_pattern(i)
             For j = 1 To BOARD_SIZE
                 For k = 1 To BOARD_SIZE
-                    ' Digits come out least significant first, so hyouko is the stored board
+                    ' Digits come out least significant first, so mem_bd is the stored board
                     ' turned 180 degrees; that does not change which mirror symmetries it has.
                     m = n Mod 4
                     n = n \ 4
-                    hyouko(j, k) = m
+                    mem_bd(j, k) = m
                 Next k
             Next j
 
             For k = 0 To 3
-                aaa(k) = 0
-                bbb(k) = 0
+                inh_mm(k) = 0
+                inh_nn(k) = 0
             Next k
 
 
             ' Cell number back to row and column; cell 6 gives row Int(5/3)+1 = 2 and column 5 Mod
             ' 3+1 = 3.
-            aaa(0) = Int((hit_inh_pos(hit_count - 1) - 1) / BOARD_SIZE) + 1
-            bbb(0) = (hit_inh_pos(hit_count - 1) - 1) Mod BOARD_SIZE + 1
-            pos_num = 0
+            inh_mm(0) = Int((hit_inh_pos(hit_count - 1) - 1) / BOARD_SIZE) + 1
+            inh_nn(0) = (hit_inh_pos(hit_count - 1) - 1) Mod BOARD_SIZE + 1
+            symmetric_lr = 0
             For j = 1 To BOARD_SIZE
                 ' Int(1 + 0.5) is 1, so only column 1 is compared with column 3; the middle column
                 ' is its own mirror.
                 For k = 1 To Int(1 + 0.5)
-                    If hyouko(j, k) <> hyouko(j, BOARD_SIZE - k + 1) Then
+                    If mem_bd(j, k) <> mem_bd(j, BOARD_SIZE - k + 1) Then
                         GoTo not_symmetric_lr
                     End If
                 Next k
             Next j
-            pos_num = 1
-            aaa(1) = aaa(0)
-            bbb(1) = BOARD_SIZE - bbb(0) + 1
+            symmetric_lr = 1
+            inh_mm(1) = inh_mm(0)
+            inh_nn(1) = BOARD_SIZE - inh_nn(0) + 1
 not_symmetric_lr:
-            flag = 0
+            symmetric_ud = 0
             For k = 1 To BOARD_SIZE
                 For j = 1 To Int(1 + 0.5)
-                    If hyouko(j, k) <> hyouko(BOARD_SIZE - j + 1, k) Then
+                    If mem_bd(j, k) <> mem_bd(BOARD_SIZE - j + 1, k) Then
                         GoTo not_symmetric_ud
                     End If
                 Next j
             Next k
-            flag = 1
-            aaa(2) = BOARD_SIZE - aaa(0) + 1
-            bbb(2) = bbb(0)
+            symmetric_ud = 1
+            inh_mm(2) = BOARD_SIZE - inh_mm(0) + 1
+            inh_nn(2) = inh_nn(0)
 not_symmetric_ud:
-            If pos_num = 1 And flag = 1 Then
-                aaa(3) = BOARD_SIZE - aaa(0) + 1
-                bbb(3) = BOARD_SIZE - bbb(0) + 1
+            If symmetric_lr = 1 And symmetric_ud = 1 Then
+                inh_mm(3) = BOARD_SIZE - inh_mm(0) + 1
+                inh_nn(3) = BOARD_SIZE - inh_nn(0) + 1
             End If
 
             pos_num_string = ""
             pos_prv_num = 0
             For k = 0 To 3
                 ' Unused slots stay 0 and give (0-1)*3+0 = -3, so they are skipped.
-                cc = (aaa(k) - 1) * BOARD_SIZE + bbb(k)
+                cc = (inh_mm(k) - 1) * BOARD_SIZE + inh_nn(k)
                 If cc > 0 Then
                     ' Only a repeat of the previous cell is dropped from the log, as when a
                     ' middle-column move mirrors onto itself; the Or makes repeats harmless.
@@ -384,7 +384,7 @@ not_symmetric_ud:
             If mem_inhibit(i) = ALL_INHIBIT And hit_count > 0 Then      '  Rev_Bd()を分析して必勝の盤形を発見した場合のみあり得る
                 coloringNum = 6
                 addLogData("この盤形は必敗　一つ手前の手を反省")
-                coloringNum = w_c
+                coloringNum = saved_coloring
             Else
                 Exit Do
             End If
@@ -417,18 +417,18 @@ not_symmetric_ud:
         Dim i As Integer
         Dim tmp_i As Integer
 
-        Dim tmp1 As Integer
+        Dim winhit As Integer
         ' auto2でないときは反省が求められている
-        tmp1 = mem_winhit(mem_equal)
-        ' A positive tmp1 is a recorded win; a recorded loss is also replayed when auto_type and
+        winhit = mem_winhit(mem_equal)
+        ' A positive winhit is a recorded win; a recorded loss is also replayed when auto_type and
         ' tmp_auto_type are both 1, hence Math.Abs.
-        If tmp1 > 0 Or (tmp1 <> 0 And auto_type = 1 And tmp_auto_type = 1) Then        ' LPが勝つ
-            If (inhibit_num And (2 ^ (SIZE_SIZE - Math.Abs(tmp1)))) = 0 Then        ' まだ禁止になっていない
+        If winhit > 0 Or (winhit <> 0 And auto_type = 1 And tmp_auto_type = 1) Then        ' LPが勝つ
+            If (inhibit_num And (2 ^ (SIZE_SIZE - Math.Abs(winhit)))) = 0 Then        ' まだ禁止になっていない
                 ' 勝つ手はまだ禁止になっていない
                 ' 勝つ手を打つ
-                mm_pos = Int((Math.Abs(tmp1) - 1) / BOARD_SIZE) + 1
-                nn_pos = (Math.Abs(tmp1) - 1) Mod BOARD_SIZE + 1
-                If tmp1 < 0 Then
+                mm_pos = Int((Math.Abs(winhit) - 1) / BOARD_SIZE) + 1
+                nn_pos = (Math.Abs(winhit) - 1) Mod BOARD_SIZE + 1
+                If winhit < 0 Then
                     addLogData("前回負けた手を打つ " & (BOARD_SIZE * (mm_pos - 1) + nn_pos))
                 Else
                     addLogData("前回勝った手を打つ " & (BOARD_SIZE * (mm_pos - 1) + nn_pos))
@@ -440,7 +440,7 @@ not_symmetric_ud:
                 ' Rnd() is below 1, so the index runs from 0 to ok_count-1.
                 mm_pos = ok_mm(tmp_i)
                 nn_pos = ok_nn(tmp_i)
-                If tmp1 < 0 Then
+                If winhit < 0 Then
                     addLogData("前回負けた手は禁止済み。非禁止点にランダムに打つ " & (BOARD_SIZE * (mm_pos - 1) + nn_pos))
                 Else
                     addLogData("前回勝った手は禁止済み。非禁止点にランダムに打つ " & (BOARD_SIZE * (mm_pos - 1) + nn_pos))
@@ -448,10 +448,10 @@ not_symmetric_ud:
             End If
 
         Else    'LPが負けるか（その手を避ける）、記録にない
-            If tmp1 < 0 Then        ' LPが負ける
+            If winhit < 0 Then        ' LPが負ける
                 ' その手を避ける
-                i = Int((Math.Abs(tmp1) - 1) / BOARD_SIZE) + 1
-                j = (Math.Abs(tmp1) - 1) Mod BOARD_SIZE + 1
+                i = Int((Math.Abs(winhit) - 1) / BOARD_SIZE) + 1
+                j = (Math.Abs(winhit) - 1) Mod BOARD_SIZE + 1
                 If ok_count > 1 Then
                     ' With ok_count above 1 another allowed cell exists, so the loop ends; with
                     ' one allowed cell it is played even if it lost before.
