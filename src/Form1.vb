@@ -151,7 +151,6 @@ Public Class Form1
         ' to the computer turn.
         If turn_count = 0 And starter_flag = 2 Then GoTo GoToCompPrivate2
 
-GoToCompPrivate:
         draw_message("　　　　あなたの番です", "")
 
         ' This flag is cleared while the computer thinks and while dialogs are open, so clicks in

@@ -179,11 +179,11 @@ Module Module4_ファイル操作
             coloringNum = 6
             addLogData("データ読み込み中")
             coloringNum = 7
-            addLogData("　経験したゲーム数 " & (game_count))
-            addLogData("　人の勝ち数 " & (win_count_human))
-            addLogData("　コンピュータの勝ち数 " & (win_count_comp))
-            addLogData("　読みの深さ " & (searchDepth))
-            addLogData("　記録されている盤形の数 " & (mem_count))
+            addLogData("　経験したゲーム数 " & game_count)
+            addLogData("　人の勝ち数 " & win_count_human)
+            addLogData("　コンピュータの勝ち数 " & win_count_comp)
+            addLogData("　読みの深さ " & searchDepth)
+            addLogData("　記録されている盤形の数 " & mem_count)
 
             ' Indexes 1 to 9 are empty-square counts. full_search picks its depth from this table.
             max_depth_list(9) = searchDepth

@@ -135,9 +135,7 @@ Module Module5_先読み処理
         Dim A As Integer
         Dim B As Integer
         Dim eval As Integer
-        Dim branch As Integer
         Dim saved_coloring As Integer
-        branch = 0
 
         count_space()
         ' The search depth depends on how many squares are still empty.
@@ -168,7 +166,6 @@ Module Module5_先読み処理
                 End If
 
 
-                branch = branch + 1
                 If bd(m, n, 0) = 0 Then
                     ' rev_pattern is indexed (n, m), the reverse of bd. A marked square scores 0
                     ' without being searched.

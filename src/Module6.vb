@@ -366,7 +366,7 @@ not_symmetric_ud:
                     ' Only a repeat of the previous cell is dropped from the log, as when a
                     ' middle-column move mirrors onto itself; the Or makes repeats harmless.
                     If cc <> pos_prv_num Then
-                        pos_num_string = (pos_num_string & (cc).ToString) & " "
+                        pos_num_string = pos_num_string & cc.ToString & " "
                         pos_prv_num = cc
                     End If
                     ' Cell 1 is bit 256 and cell 9 is bit 1, the same order get_ok_count reads.
