@@ -42,8 +42,9 @@ Public Class Form1
             Form2.Show()
 
             Dim H As Integer, W As Integer
-            H = Screen.GetWorkingArea(Me).Height
-            W = Screen.GetWorkingArea(Me).Right
+            Dim workingArea As Rectangle = Screen.GetWorkingArea(Me)
+            H = workingArea.Height
+            W = workingArea.Right
 
             ' Puts the log window to the right of the game. If it would run past the work area,
             ' both windows shift left, and this form is kept at 0 or more. Example: W=1366,
@@ -57,7 +58,7 @@ Public Class Form1
                 If Me.Left < 0 Then Me.Left = 0
             End If
 
-            Form2.Top = Screen.GetWorkingArea(Me).Top
+            Form2.Top = workingArea.Top
             Form2.Height = H
 
             Form2.Show()
